@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Public Class Form1
-    Private con As New SqlConnection("Data Source=db-host.example;Initial Catalog=TrialDB;Integrated Security=True")
+    Private con As New SqlConnection(ConfigurationManager.ConnectionStrings("TrialDB").ConnectionString)
     Private b_no As Integer
     Private d_date As Date
     Private f_date As Date
@@ -18,8 +18,8 @@ Public Class Form1
         rate = txt_rate.Text
 
         Dim zerodate As New DateTime(1, 1, 1)
-        Dim a = DT_From.Value
-        Dim b = DT_to.Value
+        Dim a = DT_From.Value.Date
+        Dim b = DT_to.Value.Date
         Dim span = b - a
         Dim yr = (zerodate + span).Year - 1
         ' Counts only month boundaries crossed and ignores the day: 31 Jan to 1 Feb gives 1, and 1
