@@ -63,17 +63,13 @@ Public Class FormTests
         End Try
     End Sub
 
-    Private Shared Function Grid(form As Form1) As DataGridView
-        Return CType(form.Controls.Find("DataGridView1", False)(0), DataGridView)
-    End Function
-
     <Fact>
     Public Sub OpeningFillsTheGridWithEveryBill()
         StandIn.Query("Insert into Table_Bill values (@p0,@p1,@p2,@p1,@p1,0,100,0)", "1", "01/05/2026", "A-1")
         StandIn.Query("Insert into Table_Bill values (@p0,@p1,@p2,@p1,@p1,0,200,0)", "2", "02/05/2026", "B-2")
         Using form As New Form1()
             form.Show()
-            Assert.Equal({"1 A-1", "2 B-2"}, Grid(form).Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(2).Value}"))
+            Assert.Equal({"1 A-1", "2 B-2"}, CType(form.Controls.Find("DataGridView1", False)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(2).Value}"))
         End Using
     End Sub
 
@@ -82,7 +78,7 @@ Public Class FormTests
         Using form As New Form1()
             form.Show()
             Submit(form, "7", New Date(2025, 11, 15), New Date(2026, 2, 10), "500")
-            Dim row = Grid(form).Rows.Cast(Of DataGridViewRow).Single()
+            Dim row = CType(form.Controls.Find("DataGridView1", False)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Single()
             Assert.Equal({"7", "3", "500", "1500"}, {row.Cells(0).Value, row.Cells(5).Value, row.Cells(6).Value, row.Cells(7).Value})
         End Using
         ' With the dates as the form opens them, From and To are the same day.

@@ -50,7 +50,8 @@ Module Program
                         Case &H1 ' SQL batch
                             r.ReadBytes(r.ReadInt32() - 4)
                             Execute(db, Encoding.Unicode.GetString(r.ReadBytes(message.Length)), New Dictionary(Of String, String), w)
-                        Case &H3 ' RPC: sp_executesql with the statement, the declarations, then NVARCHAR parameters
+                        Case &H3 ' RPC: ALL_HEADERS, ProcID 10 (sp_executesql) and option flags; then the statement, the
+                            ' declarations and the named parameters, each an NVARCHAR
                             r.ReadBytes(r.ReadInt32() - 4 + 6)
                             Dim values As New List(Of KeyValuePair(Of String, String))
                             While message.Position < message.Length
