@@ -41,8 +41,11 @@ Public Class Form1
         cmd.Parameters.AddWithValue("@months", CStr(months))
         cmd.Parameters.AddWithValue("@rate", CStr(rate))
         cmd.Parameters.AddWithValue("@amount", CStr(amount))
-        cmd.ExecuteNonQuery()
-        con.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            con.Close()
+        End Try
         MsgBox("Sucessfully Inserted")
         LoadDatainGrid()
 

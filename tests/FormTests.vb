@@ -81,11 +81,15 @@ Public Class FormTests
             Dim row = CType(form.Controls.Find("DataGridView1", False)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Single()
             Assert.Equal({"7", "3", "500", "1500"}, {row.Cells(0).Value, row.Cells(5).Value, row.Cells(6).Value, row.Cells(7).Value})
         End Using
-        ' With the dates as the form opens them, From and To are the same day.
+        ' With the dates as the form opens them, From and To are the same day. An insert that the database
+        ' refuses (a Bill No already there, under a unique index) leaves the next Submit working.
+        StandIn.Query("Create unique index bill_no on Table_Bill (b_no)")
         Using form As New Form1()
             form.Show()
+            Assert.Throws(Of SqlException)(Sub() Submit(form, "7", Nothing, Nothing, "500"))
             Submit(form, "8", Nothing, Nothing, "500")
         End Using
+        StandIn.Query("Drop index bill_no")
         Dim table = StandIn.Query("Select b_no, months, amount from Table_Bill order by b_no")
         Assert.Equal({"7 3 1500", "8 0 0"}, table.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
     End Sub
