@@ -25,10 +25,8 @@ Public Class Form1
         ' Counts only month boundaries crossed and ignores the day: 31 Jan to 1 Feb gives 1, and 1
         ' Jan to 31 Jan gives 0.
         Dim months = (b.Month - a.Month) + 12 * (b.Year - a.Year)
-        Dim days = span.Days
         ' For example, a rate of 500 over 3 months gives 1500.
         Dim amount = (rate * months)
-        Dim abc = (t_date - f_date).TotalDays.ToString
         con.Open()
         ' No column list is given, so the parameter order must match the column order of
         ' Table_Bill.
