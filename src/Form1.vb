@@ -18,13 +18,11 @@ Public Class Form1
         rate = txt_rate.Text
 
         Dim zerodate As New DateTime(1, 1, 1)
-        Dim a = DT_From.Value.Date
-        Dim b = DT_to.Value.Date
-        Dim span = b - a
+        Dim span = t_date - f_date
         Dim yr = (zerodate + span).Year - 1
         ' Counts only month boundaries crossed and ignores the day: 31 Jan to 1 Feb gives 1, and 1
         ' Jan to 31 Jan gives 0.
-        Dim months = (b.Month - a.Month) + 12 * (b.Year - a.Year)
+        Dim months = (t_date.Month - f_date.Month) + 12 * (t_date.Year - f_date.Year)
         ' For example, a rate of 500 over 3 months gives 1500.
         Dim amount = (rate * months)
         con.Open()
